@@ -47,6 +47,13 @@ Public Class SaverTests
             f.Show()
             Assert.Equal("", f.lblArticle.Text)
         End Using
+        utils.WriteToReg("doWikipedia", "Y")
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Using f As New frmMain
+            f.Show()
+            Assert.DoesNotContain(f.lblArticle.Text, articles)
+            Assert.NotEqual("", f.lblArticle.Text)
+        End Using
     End Sub
 
     <Fact> Public Sub KillThingsEndsListedPrograms()
