@@ -18,9 +18,14 @@ Partial Public Class frmMain
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.lblArticle = New Label With {.ForeColor = Color.White, .Font = New Font("Microsoft Sans Serif", 14.0!)}
+        Me.lblArticle = New Label
         Me.tmrChange = New Timer(Me.components)
         Me.SuspendLayout()
+        '
+        'lblArticle
+        '
+        Me.lblArticle.ForeColor = Color.White
+        Me.lblArticle.Font = New Font("Microsoft Sans Serif", 14.0!)
         '
         'frmMain
         '

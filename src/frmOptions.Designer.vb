@@ -13,17 +13,44 @@ Partial Public Class frmOptions
     Friend WithEvents btnCancel As Button
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.chkWikipedia = New CheckBox With {.AutoSize = True, .Location = New Point(12, 12), .Text = "Show Wikipedia articles"}
-        Me.chkKillIE = New CheckBox With {.AutoSize = True, .Location = New Point(12, 40), .Text = "Close Internet Explorer and Firefox when the saver starts"}
-        Me.lblChange = New Label With {.AutoSize = True, .Location = New Point(12, 74), .Text = "Seconds between articles"}
-        Me.nudChange = New NumericUpDown With {.Location = New Point(270, 72), .Width = 72, .Minimum = 1, .Maximum = 3600}
-        Me.lblStop = New Label With {.AutoSize = True, .Location = New Point(12, 102), .Text = "Stop changing articles after (minutes)"}
-        Me.nudStop = New NumericUpDown With {.Location = New Point(270, 100), .Width = 72, .Minimum = 1, .Maximum = 1440}
-        Me.lblKillOthers = New Label With {.AutoSize = True, .Location = New Point(12, 130), .Text = "Other programs to close (comma separated)"}
-        Me.txtKillOthers = New TextBox With {.Location = New Point(12, 152), .Width = 330}
-        Me.btnOK = New Button With {.Location = New Point(186, 186), .Text = "OK"}
-        Me.btnCancel = New Button With {.Location = New Point(267, 186), .Text = "Cancel"}
+        Me.chkWikipedia = New CheckBox
+        Me.chkKillIE = New CheckBox
+        Me.lblChange = New Label
+        Me.nudChange = New NumericUpDown
+        Me.lblStop = New Label
+        Me.nudStop = New NumericUpDown
+        Me.lblKillOthers = New Label
+        Me.txtKillOthers = New TextBox
+        Me.btnOK = New Button
+        Me.btnCancel = New Button
         Me.SuspendLayout()
+        Me.chkWikipedia.AutoSize = True
+        Me.chkWikipedia.Location = New Point(12, 12)
+        Me.chkWikipedia.Text = "Show Wikipedia articles"
+        Me.chkKillIE.AutoSize = True
+        Me.chkKillIE.Location = New Point(12, 40)
+        Me.chkKillIE.Text = "Close Internet Explorer and Firefox when the saver starts"
+        Me.lblChange.AutoSize = True
+        Me.lblChange.Location = New Point(12, 74)
+        Me.lblChange.Text = "Seconds between articles"
+        Me.nudChange.Location = New Point(250, 72)
+        Me.nudChange.Minimum = 1
+        Me.nudChange.Maximum = 3600
+        Me.lblStop.AutoSize = True
+        Me.lblStop.Location = New Point(12, 102)
+        Me.lblStop.Text = "Stop changing articles after (minutes)"
+        Me.nudStop.Location = New Point(250, 100)
+        Me.nudStop.Minimum = 1
+        Me.nudStop.Maximum = 1440
+        Me.lblKillOthers.AutoSize = True
+        Me.lblKillOthers.Location = New Point(12, 130)
+        Me.lblKillOthers.Text = "Other programs to close (comma separated)"
+        Me.txtKillOthers.Location = New Point(12, 152)
+        Me.txtKillOthers.Width = 330
+        Me.btnOK.Location = New Point(186, 186)
+        Me.btnOK.Text = "OK"
+        Me.btnCancel.Location = New Point(267, 186)
+        Me.btnCancel.Text = "Cancel"
         '
         'frmOptions
         '

@@ -16,8 +16,8 @@ Module wikipedia
                 Dim n As Integer = rnd.Next(files.Length)
                 Dim lines() As String = IO.File.ReadAllLines(files(n))
                 Dim page As XElement = <api><query><pages><page pageid=<%= n + 1 %> ns="0" title=<%= lines(0) %>>
-                                                                  <extract xml:space="preserve"><%= String.Join(vbLf, lines, 1, lines.Length - 1) %></extract>
-                                                              </page></pages></query></api>
+                    <extract xml:space="preserve"><%= String.Join(vbLf, lines, 1, lines.Length - 1) %></extract>
+                </page></pages></query></api>
                 Dim body() As Byte = Text.Encoding.UTF8.GetBytes(page.ToString())
                 ctx.Response.ContentType = "text/xml; charset=utf-8"
                 ctx.Response.OutputStream.Write(body, 0, body.Length)
