@@ -16,6 +16,7 @@ Module modMain
             ' Only allow one instance of the screen saver
             If System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1 Then
                 Application.Exit()
+                Return
             End If
 
             ' Parse command line

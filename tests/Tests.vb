@@ -56,6 +56,17 @@ Public Class SaverTests
         End Using
     End Sub
 
+    <Fact> Public Sub SecondInstanceClosesNothing()
+        IO.File.Copy("/usr/bin/mono-sgen", "/tmp/WikipediaScr", True)
+        utils.CreateReg()
+        utils.WriteToReg("killOthers", "sleep")
+        Dim first = Process.Start("/tmp/WikipediaScr", GetType(frmMain).Assembly.Location & " /c")
+        Dim sleeper = Process.Start("sleep", "60")
+        Process.Start("mono", GetType(frmMain).Assembly.Location & " /s").WaitForExit(9000)
+        first.Kill()
+        Assert.False(sleeper.HasExited)
+    End Sub
+
     <Fact> Public Sub KillThingsEndsListedPrograms()
         Dim procs As New List(Of Process)
         For Each name As String In {"firefox", "sleep"}
