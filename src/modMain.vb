@@ -8,8 +8,6 @@ Module modMain
         Dim frmMain As New WikipediaScr.frmMain
         Dim frmOptions As New WikipediaScr.frmOptions
         Dim frmPreview As New WikipediaScr.frmPreview
-        Dim api As New clsWinAPI
-        Dim rc As New clsWinAPI.RECT
         Dim argview As String
 
         Try
@@ -82,13 +80,9 @@ Module modMain
         ' reparented.
         Dim flags As Integer = api.GetWindowLong(hWnd.ToInt32, -16)
         flags = flags Or 1073741824
-        hWnd = frm.Handle
         api.SetWindowLong(hWnd.ToInt32, -16, flags)
-        hWnd = frm.Handle
         api.SetParent(hWnd.ToInt32, pid)
-        hWnd = frm.Handle
         api.SetWindowLong(hWnd.ToInt32, -8, pid)
-        hWnd = frm.Handle
         api.SetWindowPos(hWnd.ToInt32, 0, PrevWindow.left, 0, PrevWindow.right, PrevWindow.bottom, 84)
     End Sub
 #End Region
