@@ -63,10 +63,10 @@ Module modMain
     ''' Embeds frm inside the window whose handle is arg and sizes it to that window's client area.
     ''' </summary>
     Private Sub SetForm(ByRef frm As Form, ByRef arg As String)
-        Dim pid As Integer = Integer.Parse(arg)
+        Dim hWndParent As Integer = Integer.Parse(arg)
         Dim api As New clsWinAPI
         Dim PrevWindow As New clsWinAPI.RECT
-        api.GetClientRect(pid, PrevWindow)
+        api.GetClientRect(hWndParent, PrevWindow)
         With frm
             .WindowState = FormWindowState.Normal
             .FormBorderStyle = FormBorderStyle.None
@@ -81,8 +81,8 @@ Module modMain
         Dim flags As Integer = api.GetWindowLong(hWnd.ToInt32, -16)
         flags = flags Or 1073741824
         api.SetWindowLong(hWnd.ToInt32, -16, flags)
-        api.SetParent(hWnd.ToInt32, pid)
-        api.SetWindowLong(hWnd.ToInt32, -8, pid)
+        api.SetParent(hWnd.ToInt32, hWndParent)
+        api.SetWindowLong(hWnd.ToInt32, -8, hWndParent)
         api.SetWindowPos(hWnd.ToInt32, 0, PrevWindow.left, 0, PrevWindow.right, PrevWindow.bottom, 84)
     End Sub
 #End Region
