@@ -64,9 +64,8 @@ Module modMain
     ''' </summary>
     Private Sub SetForm(ByRef frm As Form, ByRef arg As String)
         Dim hWndParent As Integer = Integer.Parse(arg)
-        Dim api As New clsWinAPI
         Dim PrevWindow As New clsWinAPI.RECT
-        api.GetClientRect(hWndParent, PrevWindow)
+        clsWinAPI.GetClientRect(hWndParent, PrevWindow)
         With frm
             .WindowState = FormWindowState.Normal
             .FormBorderStyle = FormBorderStyle.None
@@ -78,12 +77,12 @@ Module modMain
         Dim hWnd As IntPtr = frm.Handle
         ' The style change has to come before SetParent, so the form already carries it when it is
         ' reparented.
-        Dim flags As Integer = api.GetWindowLong(hWnd.ToInt32, -16)
+        Dim flags As Integer = clsWinAPI.GetWindowLong(hWnd.ToInt32, -16)
         flags = flags Or 1073741824
-        api.SetWindowLong(hWnd.ToInt32, -16, flags)
-        api.SetParent(hWnd.ToInt32, hWndParent)
-        api.SetWindowLong(hWnd.ToInt32, -8, hWndParent)
-        api.SetWindowPos(hWnd.ToInt32, 0, PrevWindow.left, 0, PrevWindow.right, PrevWindow.bottom, 84)
+        clsWinAPI.SetWindowLong(hWnd.ToInt32, -16, flags)
+        clsWinAPI.SetParent(hWnd.ToInt32, hWndParent)
+        clsWinAPI.SetWindowLong(hWnd.ToInt32, -8, hWndParent)
+        clsWinAPI.SetWindowPos(hWnd.ToInt32, 0, PrevWindow.left, 0, PrevWindow.right, PrevWindow.bottom, 84)
     End Sub
 #End Region
 End Module
